@@ -35,6 +35,19 @@ Partial Public Class Form1
     Public Startpos As Integer
     Public TweetValue As String
     Public SaveYes As String
+    ''' <summary>
+    ''' Theme colours that step 041a sets and Load reads back from the registry. Search and
+    ''' ModeConfig read the menu colours through the Form1 default instance.
+    ''' </summary>
+    Public MenuMainR, MenuMainG, MenuMainB, MenuSubR, MenuSubG, MenuSubB As Integer
+    Public LineMainR, LineMainG, LineMainB, LineSubR, LineSubG, LineSubB As Integer
+    ''' <summary>
+    ''' Plain replace from the caret (034a): 0 starts at the caret. LenLong is the length of the
+    ''' last regex match (036t, 036k). RunMacroText is the macro that RunMacro runs.
+    ''' </summary>
+    Public NextSearch As Integer
+    Public LenLong As Integer
+    Public RunMacroText As String
 
     ''' <summary>
     ''' Rich edit messages that read and set the scroll position as a Point.
@@ -76,7 +89,7 @@ Partial Public Class Form1
     ''' "euc", "unicode" and "utf8" switch to ISO-2022-JP, EUC-JP, UTF-16LE and UTF-8, and any other
     ''' Encode value keeps Shift-JIS.
     ''' </summary>
-    Private Sub RichTextBox3_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub RichTextBox3_DragDrop(sender As Object, e As DragEventArgs) Handles RichTextBox3.DragDrop
         Dim iFI As Boolean = e.Data.GetDataPresent(DataFormats.FileDrop)
         If iFI = True Then
             Dim Files = e.Data.GetData(DataFormats.FileDrop)
@@ -124,18 +137,18 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RichTextBox3_GotFocus(sender As Object, e As EventArgs)
+    Private Sub RichTextBox3_GotFocus(sender As Object, e As EventArgs) Handles RichTextBox3.GotFocus
         RichTextBox1.BringToFront()
     End Sub
 
-    Private Sub RichTextBox1_DragEnter(sender As Object, e As DragEventArgs)
+    Private Sub RichTextBox1_DragEnter(sender As Object, e As DragEventArgs) Handles RichTextBox1.DragEnter
         ' RichTextBox3 is put in front holding a copy of the text, so a drop lands on it.
         ' RichTextBox1 comes back to the front after loading or when RichTextBox3 gets focus.
         RichTextBox3.Rtf = RichTextBox1.Rtf
         RichTextBox3.BringToFront()
     End Sub
 
-    Private Sub 元に戻すUToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 元に戻すUToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 元に戻すUToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",0210"
         End If
@@ -143,7 +156,7 @@ Partial Public Class Form1
         LineNumber()
     End Sub
 
-    Private Sub 切り取りToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 切り取りToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 切り取りToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",0230"
         End If
@@ -155,7 +168,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub コピーToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub コピーToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles コピーToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",0240"
         End If
@@ -164,7 +177,7 @@ Partial Public Class Form1
         LineNumber()
     End Sub
 
-    Private Sub 貼り付けToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 貼り付けToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 貼り付けToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",0250"
         End If
@@ -185,7 +198,7 @@ Partial Public Class Form1
         RichTextBox1.BringToFront()
     End Sub
 
-    Private Sub すべて選択ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub すべて選択ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles すべて選択ToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",0260"
         End If
@@ -193,12 +206,12 @@ Partial Public Class Form1
         RichTextBox1.SelectAll()
     End Sub
 
-    Private Sub RichTextBox2_Click(sender As Object, e As EventArgs)
+    Private Sub RichTextBox2_Click(sender As Object, e As EventArgs) Handles RichTextBox2.Click
 
     End Sub
 
 
-    Private Sub Label6_Click(sender As Object, e As EventArgs)
+    Private Sub Label6_Click(sender As Object, e As EventArgs) Handles Label6.Click
 
         If menu1 = "" Then
 
@@ -273,7 +286,7 @@ Partial Public Class Form1
             Label2.Text = "行の複製"
             Label3.Text = "行の削除"
             Label4.Text = ""
-            Label5.Text = ""
+            Label5.Text = "戻る"
             Label6.Text = ""
             Label7.Text = ""
             menu1 = "編集（行の編集）"
@@ -285,7 +298,7 @@ Partial Public Class Form1
     ''' Prints RichTextBox1 one page per call. Reader stays open between calls, so Nothing marks the
     ''' first page of a job, and it is set back to Nothing once the last page is drawn.
     ''' </summary>
-    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim masaka0 As String = "0"
 
 
@@ -376,7 +389,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub RichTextBox1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub RichTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles RichTextBox1.KeyDown
         PutColor = "On"
         If OnMacro = "On" Then
             KeyPush = "On"
@@ -387,7 +400,7 @@ Partial Public Class Form1
     ''' With menu1 "ファイル" the click stops the application through End, which skips FormClosing and
     ''' its save prompt. With "編集" it selects all text.
     ''' </summary>
-    Private Sub Label7_Click(sender As Object, e As EventArgs)
+    Private Sub Label7_Click(sender As Object, e As EventArgs) Handles Label7.Click
         If menu1 = "" Then
             Exit Sub
         ElseIf menu1 = "ファイル" Then
@@ -611,7 +624,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RichTextBox1_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RichTextBox1_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RichTextBox1.SelectionChanged
         If OnMacro = "On" Then
             ' Records start and length, e.g. ",000a12,000b0". Selection changes made by code, such
             ' as the line operations below, are recorded here too.
@@ -619,7 +632,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Twitterで選択範囲をつぶやくToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub Twitterで選択範囲をつぶやくToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Twitterで選択範囲をつぶやくToolStripMenuItem.Click
         TweetSelected()
     End Sub
 
@@ -632,7 +645,7 @@ Partial Public Class Form1
         twe.Show(Me)
     End Sub
 
-    Private Sub 選択範囲をつぶやくToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 選択範囲をつぶやくToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 選択範囲をつぶやくToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",053a"
         End If
@@ -640,7 +653,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub 計算結果と置き換えToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 計算結果と置き換えToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 計算結果と置き換えToolStripMenuItem.Click
         ' The code is appended after the calculation, even when it stopped on an empty selection
         ' or an error.
         CalcReplace()
@@ -649,7 +662,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub 計算結果を表示ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 計算結果を表示ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 計算結果を表示ToolStripMenuItem.Click
         CalcMsg()
         If OnMacro = "On" Then
             MacroText = MacroText & ",051b"
@@ -657,7 +670,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub 計算結果を入力ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 計算結果を入力ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 計算結果を入力ToolStripMenuItem.Click
         CalcInsert()
         If OnMacro = "On" Then
             MacroText = MacroText & ",051c"
@@ -665,7 +678,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub 行選択SToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 行選択SToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 行選択SToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",026a"
         End If
@@ -673,7 +686,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub 行複製CToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 行複製CToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 行複製CToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",026b"
         End If
@@ -681,7 +694,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub 行削除DToolStripMenuItem_Click_1(sender As Object, e As EventArgs)
+    Private Sub 行削除DToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles 行削除DToolStripMenuItem.Click
         If OnMacro = "On" Then
             MacroText = MacroText & ",026c"
         End If
@@ -755,28 +768,28 @@ Partial Public Class Form1
         Return StrConv(WideValue, VbStrConv.Wide)
     End Function
 
-    Private Sub 小文字に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 小文字に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 小文字に変換ToolStripMenuItem.Click
         lowchange()
         If OnMacro = "On" Then
             MacroText = MacroText & ",053b"
         End If
     End Sub
 
-    Private Sub 大文字に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 大文字に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 大文字に変換ToolStripMenuItem.Click
         capitalChange()
         If OnMacro = "On" Then
             MacroText = MacroText & ",053c"
         End If
     End Sub
 
-    Private Sub 半角に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 半角に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 半角に変換ToolStripMenuItem.Click
         halfChange()
         If OnMacro = "On" Then
             MacroText = MacroText & ",053d"
         End If
     End Sub
 
-    Private Sub 全角に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 全角に変換ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 全角に変換ToolStripMenuItem.Click
         fullchange()
         If OnMacro = "On" Then
             MacroText = MacroText & ",053e"
@@ -786,7 +799,7 @@ Partial Public Class Form1
     ''' On backspace, RichTextBox1's scroll position is copied to RichTextBox2 so the two stay in
     ''' step when text is removed.
     ''' </summary>
-    Private Sub RichTextBox1_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub RichTextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles RichTextBox1.KeyPress
         KeyAscii = AscW(e.KeyChar)
         If KeyAscii = 8 Then
             Dim curPos As New System.Drawing.Point 'スクロールの現在位置を格納する変数
@@ -800,5 +813,235 @@ Partial Public Class Form1
         BeforeKeyAscii = AscW(e.KeyChar)
     End Sub
 
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        softname = "TouchingEditor"
+        Filename = "無題"
+        Me.Text = Filename & " - " & softname
+        Mode = "text"
+        OnMacro = "Off"
+        Full = 0
+        ShowRootPage()
+        ' The theme is read back from where step 041a writes it and applied through that step.
+        Dim colorReg = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TouchingEditor\Color")
+        RunMacroText = ""
+        For Each colorName In {"MenuMainR", "MenuMainG", "MenuMainB", "MenuSubR", "MenuSubG", "MenuSubB",
+                               "LineMainR", "LineMainG", "LineMainB", "LineSubR", "LineSubG", "LineSubB"}
+            RunMacroText = RunMacroText & ",041a" & colorReg.GetValue(colorName, If(colorName.Contains("Main"), 80, 200))
+        Next
+        RunMacro()
+        Encode = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TouchingEditor\Encode").GetValue("Encode", "Shift-JIS")
+        LineNumber()
+    End Sub
+
+    Private Sub ShowRootPage()
+        menu1 = ""
+        Label1.Text = "ファイル"
+        Label2.Text = "編集"
+        Label3.Text = "検索・置換"
+        Label4.Text = "モード"
+        Label5.Text = If(OnMacro = "On", "記録終了", "マクロ記録")
+        Label6.Text = If(_bScreenMode, "通常表示", "全画面" & vbNewLine & "表示")
+        Label7.Text = ""
+    End Sub
+
+    Private Sub Label1_Click(sender As Object, e As EventArgs) Handles Label1.Click
+        If menu1 = "" Then
+            Label1.Text = "新規"
+            Label2.Text = "開く"
+            Label3.Text = "保存"
+            Label4.Text = "文字コード" & vbNewLine & Encode
+            Label5.Text = "戻る"
+            Label6.Text = "印刷" & vbNewLine & "プレビュー"
+            Label7.Text = "終了"
+            menu1 = "ファイル"
+        ElseIf menu1 = "ファイル" Then
+            RunFileStep(",0110")
+        ElseIf menu1 = "編集" Then
+            元に戻すUToolStripMenuItem_Click(sender, e)
+        ElseIf menu1 = "編集（行の編集）" Then
+            行選択SToolStripMenuItem_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub Label2_Click(sender As Object, e As EventArgs) Handles Label2.Click
+        If menu1 = "" Then
+            Label1.Text = "元に戻す"
+            Label2.Text = "切り取り"
+            Label3.Text = "コピー"
+            Label4.Text = "貼り付け"
+            Label5.Text = "戻る"
+            Label6.Text = "行の編集"
+            Label7.Text = "すべて選択"
+            menu1 = "編集"
+        ElseIf menu1 = "ファイル" Then
+            Dim dialog As New OpenFileDialog
+            If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                RunFileStep(",0120" & dialog.FileName)
+            End If
+        ElseIf menu1 = "編集" Then
+            切り取りToolStripMenuItem_Click(sender, e)
+        ElseIf menu1 = "編集（行の編集）" Then
+            行複製CToolStripMenuItem_Click(sender, e)
+        End If
+    End Sub
+
+    Private Sub Label3_Click(sender As Object, e As EventArgs) Handles Label3.Click
+        If menu1 = "" Then
+            Search.Show()
+        ElseIf menu1 = "ファイル" Then
+            save()
+        ElseIf menu1 = "編集" Then
+            コピーToolStripMenuItem_Click(sender, e)
+        ElseIf menu1 = "編集（行の編集）" Then
+            行削除DToolStripMenuItem_Click_1(sender, e)
+        End If
+    End Sub
+
+    Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Label4.Click
+        If menu1 = "" Then
+            ModeConfig.Show()
+        ElseIf menu1 = "ファイル" Then
+            Dim encodes As String() = {"Shift-JIS", "jis", "euc", "unicode", "utf8"}
+            RunFileStep(",0130" & encodes((Array.IndexOf(encodes, Encode) + 1) Mod encodes.Length))
+            Label4.Text = "文字コード" & vbNewLine & Encode
+        ElseIf menu1 = "編集" Then
+            貼り付けToolStripMenuItem_Click(sender, e)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' On the root page starts recording (clearing the last macro) or stops it; on the other
+    ''' pages it is 戻る. Either way the root page is shown.
+    ''' </summary>
+    Private Sub Label5_Click(sender As Object, e As EventArgs) Handles Label5.Click
+        If menu1 = "" Then
+            If OnMacro = "On" Then
+                OnMacro = "Off"
+            Else
+                MacroText = ""
+                OnMacro = "On"
+            End If
+        End If
+        ShowRootPage()
+    End Sub
+
+    ''' <summary>
+    ''' Runs a file step of RunMacro (0110, 0120, 0130, 0140) and records it while a macro is
+    ''' being recorded.
+    ''' </summary>
+    Private Sub RunFileStep(ByVal macroStep As String)
+        RunMacroText = macroStep
+        RunMacro()
+        If OnMacro = "On" Then
+            MacroText = MacroText & macroStep
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Saves through step 0140; the untitled file "無題" asks for a name first.
+    ''' </summary>
+    Public Sub save()
+        Dim path As String = Filename
+        If Filename = "無題" Then
+            Dim dialog As New SaveFileDialog
+            If dialog.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then
+                Exit Sub
+            End If
+            path = dialog.FileName
+        End If
+        RunFileStep(",0140" & path)
+    End Sub
+
+    Private Sub マクロの実行ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles マクロの実行ToolStripMenuItem.Click
+        RunMacroText = MacroText
+        RunMacro()
+    End Sub
+
+    ''' <summary>
+    ''' Typed text is recorded as step 0000, which replays the whole text. A text that differs
+    ''' from WriteBefore puts "*" in the title, which SaveCheck looks for.
+    ''' </summary>
+    Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs) Handles RichTextBox1.TextChanged
+        If OnMacro = "On" And KeyPush = "On" Then
+            MacroText = MacroText & ",0000" & RichTextBox1.Text
+        End If
+        If WriteBefore <> RichTextBox1.Text Then
+            Me.Text = "*" & Filename & " - " & softname
+        End If
+        LineNumber()
+    End Sub
+
+    Private Sub RichTextBox3_DragEnter(sender As Object, e As DragEventArgs) Handles RichTextBox3.DragEnter
+        e.Effect = DragDropEffects.Copy
+    End Sub
+
+    ''' <summary>
+    ''' Writes "    1", "    2", ... into RichTextBox2, one for each line of RichTextBox1.
+    ''' </summary>
+    Public Sub LineNumber()
+        Dim numbers As New System.Text.StringBuilder
+        For lineNo As Integer = 1 To RichTextBox1.Text.Split(vbLf).Length
+            numbers.Append(If(lineNo = 1, "", vbLf) & CStr(lineNo).PadLeft(5))
+        Next
+        RichTextBox2.Text = numbers.ToString()
+    End Sub
+
+    ''' <summary>
+    ''' Paints the whole text in the plain colour; ModeColor then colours it for Mode.
+    ''' </summary>
+    Public Sub TextColor()
+        PaintText(Nothing)
+        PutColor = "On"
+    End Sub
+
+    ''' <summary>
+    ''' Colours tags for html, and selectors and property names for css; text mode colours nothing.
+    ''' </summary>
+    Public Sub ModeColor()
+        If PutColor = "On" Or FileOpen = "On" Then
+            If Mode = "html" Then
+                PaintText("<[^>]*>")
+            ElseIf Mode = "css" Then
+                PaintText("[^{};]+(?=\{)|[\w-]+(?=\s*:)")
+            End If
+            PutColor = "Off"
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Paints the text black and the pattern's matches blue, keeping the caret and selection. The
+    ''' selections made here are not recorded.
+    ''' </summary>
+    Private Sub PaintText(ByVal pattern As String)
+        Dim recording As String = OnMacro
+        Dim selStart As Integer = RichTextBox1.SelectionStart
+        Dim selLength As Integer = RichTextBox1.SelectionLength
+        OnMacro = "Off"
+        RichTextBox1.SelectAll()
+        RichTextBox1.SelectionColor = Color.Black
+        If pattern IsNot Nothing Then
+            For Each found As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(RichTextBox1.Text, pattern)
+                RichTextBox1.Select(found.Index, found.Length)
+                RichTextBox1.SelectionColor = Color.Blue
+            Next
+        End If
+        RichTextBox1.Select(selStart, selLength)
+        OnMacro = recording
+    End Sub
+
+    ''' <summary>
+    ''' Sets Mode from Filename's extension, as a dropped file does, and colours the text again.
+    ''' </summary>
+    Public Sub modechange()
+        Select Case Filename.Substring(Filename.LastIndexOf(".") + 1)
+            Case "html", "htm"
+                Mode = "html"
+            Case "css"
+                Mode = "css"
+            Case "txt"
+                Mode = "text"
+        End Select
+        ModeColor()
+    End Sub
 
 End Class
