@@ -356,7 +356,7 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                         SearchStr, CompareMethod.Text)
 
                 Dim RichTextBox1Aft As String
-                RichTextBox1Aft = RichTextBox1.Text.Substring(NextSearch)
+                RichTextBox1Aft = RichTextBox1.Text.Substring(NextSearch - 1 + Len(SearchStr))
 
                 Try
                     RichTextBox1mid = RichTextBox1mid.Substring(0, Len(RichTextBox1mid) - Len(RichTextBox1Aft))

@@ -131,11 +131,11 @@ Public Class Search
                 NextSearch = InStr(NextSearch + 1, Form1.RichTextBox1.Text, TextBox1.Text, CompareMethod.Binary)
                 'カーソルの位置から検索
 
-                Dim beforecList2 As String = Form1.RichTextBox1.Text.Substring(NextSearch)
+                Dim beforecList2 As String = Form1.RichTextBox1.Text.Substring(NextSearch - 1 + Len(TextBox1.Text))
 
                 Try
-                    ' When no match remains, NextSearch becomes 0 and beforecList2 is the whole
-                    ' text. The length then goes negative and Substring throws, so the method
+                    ' When no match remains, NextSearch becomes 0 and beforecList2 is nearly the
+                    ' whole text. The length then goes negative and Substring throws, so the method
                     ' returns with the text unchanged.
                     afresplace = afresplace.Substring(0, Len(afresplace) - Len(beforecList2))
                 Catch ex As Exception

@@ -99,8 +99,8 @@ Public Class FileTests
         Assert.Equal("<p>x</p>", main.RichTextBox1.Text)
         Assert.Equal("html", main.Mode)
         Assert.Equal(path & " - TouchingEditor", main.Text)
-        Assert.Equal(Color.Blue, ColorAt(main, 0))
-        Assert.Equal(Color.Black, ColorAt(main, 3))
+        Assert.Equal(Color.Blue.ToArgb(), ColorAt(main, 0))
+        Assert.Equal(Color.Black.ToArgb(), ColorAt(main, 3))
     End Sub
 
     <Fact>
@@ -123,8 +123,8 @@ Public Class FileTests
         Assert.Equal("*無題 - TouchingEditor", main.Text)
     End Sub
 
-    Friend Shared Function ColorAt(main As TouchingEditor.Form1, index As Integer) As Color
+    Friend Shared Function ColorAt(main As TouchingEditor.Form1, index As Integer) As Integer
         main.RichTextBox1.Select(index, 1)
-        Return main.RichTextBox1.SelectionColor
+        Return main.RichTextBox1.SelectionColor.ToArgb()
     End Function
 End Class

@@ -1,0 +1,135 @@
+Public Class EditTests
+    <Fact>
+    Public Sub CopyPasteCutUndoAndSelectAllFromTheEditPage()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "abc-def"
+        Window.Click(main.Label2)
+        Window.Click(main.Label7)
+        Assert.Equal(7, main.RichTextBox1.SelectionLength)
+        main.RichTextBox1.Select(0, 3)
+        main.RichTextBox1.SelectionColor = Color.Red
+        Window.Click(main.Label3)
+        main.RichTextBox1.Select(7, 0)
+        Window.Click(main.Label4)
+        ' Pasted text arrives in black whatever it was copied as.
+        Assert.StartsWith("abc-defabc", main.RichTextBox1.Text)
+        Assert.Equal(Color.Black.ToArgb(), FileTests.ColorAt(main, 8))
+        main.RichTextBox1.Select(0, 4)
+        Window.Click(main.Label2)
+        Assert.StartsWith("defabc", main.RichTextBox1.Text)
+        Assert.Equal("abc-", Clipboard.GetText())
+        ' Mono's undo brings the cut text back but for its last character.
+        Window.Click(main.Label1)
+        Assert.StartsWith("abc", main.RichTextBox1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SelectDuplicateAndDeleteTheCaretsLine()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "one" & vbLf & "two" & vbLf & "three"
+        Window.Click(main.Label2)
+        Window.Click(main.Label6)
+        main.RichTextBox1.Select(5, 0)
+        Window.Click(main.Label1)
+        Assert.Equal("two", main.RichTextBox1.SelectedText)
+        main.RichTextBox1.Select(5, 0)
+        Window.Click(main.Label2)
+        Assert.Equal("one" & vbLf & "two" & vbLf & "two" & vbLf & "three", main.RichTextBox1.Text)
+        Assert.Equal("    1" & vbLf & "    2" & vbLf & "    3" & vbLf & "    4", main.RichTextBox2.Text)
+        main.Activate()
+        main.RichTextBox1.Focus()
+        main.RichTextBox1.Select(5, 0)
+        Window.Click(main.Label3)
+        For i = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+        Assert.Equal("one" & vbLf & vbLf & "two" & vbLf & "three", main.RichTextBox1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub LineSelectionAtTheVeryStartSelectsNothing()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "one" & vbLf & "two"
+        main.RichTextBox1.Select(0, 0)
+        main.SelectRow()
+        Assert.Equal(0, main.RichTextBox1.SelectionLength)
+        ' On the first line after the start, the line runs from the text's start to its break.
+        main.RichTextBox1.Select(2, 0)
+        main.SelectRow()
+        Assert.Equal("one", main.RichTextBox1.SelectedText)
+    End Sub
+
+    <Fact>
+    Public Sub FullScreenOnAndOff()
+        Dim main = Window.Open()
+        Window.Click(main.Label6)
+        Assert.Equal(FormBorderStyle.None, main.FormBorderStyle)
+        Assert.Equal("通常表示", main.Label6.Text)
+        ' The label keeps its text across menu pages.
+        Window.Click(main.Label1)
+        Window.Click(main.Label5)
+        Assert.Equal("通常表示", main.Label6.Text)
+        Window.Click(main.Label6)
+        Assert.Equal(FormBorderStyle.Sizable, main.FormBorderStyle)
+        Assert.Equal("全画面" & vbNewLine & "表示", main.Label6.Text)
+        Window.Click(main.Label6)
+        Assert.Equal(FormBorderStyle.None, main.FormBorderStyle)
+    End Sub
+
+    <Fact>
+    Public Sub LineNumbersFollowTheText()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = String.Join(vbLf, Enumerable.Repeat("x", 10))
+        Assert.Equal(10, main.RichTextBox2.Lines.Length)
+        Assert.Equal("   10", main.RichTextBox2.Lines(9))
+        main.RichTextBox1.Text = ""
+        Assert.Equal("    1", main.RichTextBox2.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CalculationReplacesAndInserts()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "１２＋３×２"
+        main.RichTextBox1.SelectAll()
+        Window.Click(main.計算結果と置き換えToolStripMenuItem)
+        Assert.Equal("18", main.RichTextBox1.Text)
+        main.RichTextBox1.Text = "7/2"
+        main.RichTextBox1.SelectAll()
+        Window.Click(main.計算結果を入力ToolStripMenuItem)
+        ' The result is rounded to an Integer, halves to even.
+        Assert.Equal("7/2=4", main.RichTextBox1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CaseAndWidthConversionOfTheSelection()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "xAbCx"
+        main.RichTextBox1.Select(1, 3)
+        Window.Click(main.小文字に変換ToolStripMenuItem)
+        Assert.Equal("xabcx", main.RichTextBox1.Text)
+        Window.Click(main.大文字に変換ToolStripMenuItem)
+        Assert.Equal("xABCx", main.RichTextBox1.Text)
+        Assert.Equal("ABC", main.RichTextBox1.SelectedText)
+        Window.Click(main.全角に変換ToolStripMenuItem)
+        Assert.Equal("xＡＢＣx", main.RichTextBox1.Text)
+        Window.Click(main.半角に変換ToolStripMenuItem)
+        Assert.Equal("xABCx", main.RichTextBox1.Text)
+        main.RichTextBox1.Text = "\""'"
+        main.RichTextBox1.SelectAll()
+        Window.Click(main.全角に変換ToolStripMenuItem)
+        Assert.Equal("￥" & ChrW(&H201D) & "’", main.RichTextBox1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TweetEncodesTheSelectionAndOpensTheTweetWindow()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "a b&c"
+        main.RichTextBox1.SelectAll()
+        Window.Click(main.選択範囲をつぶやくToolStripMenuItem)
+        Assert.Equal("a+b%26c", main.TweetValue)
+        Dim tweets = Application.OpenForms.OfType(Of TouchingEditor.Tweet)().ToList()
+        Assert.NotEmpty(tweets)
+        tweets.ForEach(Sub(tweet) tweet.Close())
+    End Sub
+End Class

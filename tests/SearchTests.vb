@@ -1,0 +1,103 @@
+Public Class SearchTests
+    Private Shared Function OpenSearch(main As TouchingEditor.Form1, text As String, find As String, replace As String, Optional regex As Boolean = False) As TouchingEditor.Search
+        main.RichTextBox1.Text = text
+        Window.Click(main.Label3)
+        Dim search = TouchingEditor.My.MyProject.Forms.Search
+        search.TextBox1.Text = find
+        search.TextBox2.Text = replace
+        search.CheckBox1.Checked = regex
+        Return search
+    End Function
+
+    ' Replaces colour the text through an RTF round trip, which under Mono ends it with blank
+    ' lines: the replace tests compare the text without them.
+    <Fact>
+    Public Sub FindFromTheTopThenFromTheCaret()
+        Dim main = Window.Open()
+        Dim search = OpenSearch(main, "ab Ab ab", "ab", "")
+        Window.Click(search.Label3)
+        Assert.Equal(0, main.RichTextBox1.SelectionStart)
+        Assert.True(search.RadioButton2.Checked)
+        ' Plain search is case-sensitive, so "Ab" is passed over.
+        Window.Click(search.Label3)
+        Assert.Equal(6, main.RichTextBox1.SelectionStart)
+        Assert.Equal(2, main.RichTextBox1.SelectionLength)
+    End Sub
+
+    <Fact>
+    Public Sub RegexFindIgnoresCase()
+        Dim main = Window.Open()
+        Dim search = OpenSearch(main, "xx AB1 ab22", "ab\d+", "", regex:=True)
+        main.RichTextBox1.Select(0, 0)
+        Window.Click(search.Label3)
+        Assert.Equal("AB1", main.RichTextBox1.SelectedText)
+        Window.Click(search.Label3)
+        Assert.Equal("ab22", main.RichTextBox1.SelectedText)
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceFirstAndReplaceAll()
+        Dim main = Window.Open()
+        Dim search = OpenSearch(main, "a.a.A", "a", "b")
+        Window.Click(search.Label6)
+        Assert.Equal("b.a.A", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+        Window.Click(search.Label4)
+        Assert.Equal("b.b.A", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+        search.CheckBox1.Checked = True
+        search.TextBox1.Text = "(\w)\.(\w)"
+        search.TextBox2.Text = "$2$1"
+        Window.Click(search.Label6)
+        Assert.Equal("bb.A", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+        search.TextBox1.Text = "[ab]"
+        search.TextBox2.Text = "c"
+        Window.Click(search.Label4)
+        Assert.Equal("cc.A", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+    End Sub
+
+    <Fact>
+    Public Sub ReplaceFromTheCaretStopsWhenNothingIsLeft()
+        Dim main = Window.Open()
+        Dim search = OpenSearch(main, "xa xa xa", "xa", "y")
+        search.RadioButton2.Checked = True
+        main.RichTextBox1.Select(1, 0)
+        Window.Click(search.Label6)
+        Assert.Equal("xa y xa", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+        Window.Click(search.Label6)
+        Assert.Equal("xa y y", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+        Window.Click(search.Label6)
+        Assert.Equal("xa y y", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+    End Sub
+
+    <Fact>
+    Public Sub RegexReplaceFromTheCaretKeepsTheTextBefore()
+        Dim main = Window.Open()
+        Dim search = OpenSearch(main, "1 2 3", "\d", "#", regex:=True)
+        search.RadioButton2.Checked = True
+        main.RichTextBox1.Select(1, 0)
+        Window.Click(search.Label6)
+        Assert.Equal("1 # 3", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
+        Assert.Equal(1, main.RichTextBox1.SelectionStart)
+    End Sub
+
+    <Fact>
+    Public Sub ModeConfigSetsTheModeAndColoursTheText()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "<b>x</b> p { color: red; }"
+        For Each pair In {({"html", "1100000000"}), ({"css", "1111111000"}), ({"text", "0000000000"})}
+            Window.Click(main.Label4)
+            Dim dialog = TouchingEditor.My.MyProject.Forms.ModeConfig
+            dialog.RadioButton1.Checked = pair(0) = "html"
+            dialog.RadioButton2.Checked = pair(0) = "css"
+            dialog.RadioButton3.Checked = pair(0) = "text"
+            Window.Click(dialog.Label11)
+            Assert.Equal(pair(0), main.Mode)
+            Dim blue = String.Concat({0, 1, 8, 9, 10, 13, 15, 19, 21, 25}.Select(Function(i) If(FileTests.ColorAt(main, i) = Color.Blue.ToArgb(), "1", "0")))
+            Assert.Equal(pair(1), blue)
+        Next
+        ' Cancel leaves the mode as it is.
+        Window.Click(main.Label4)
+        TouchingEditor.My.MyProject.Forms.ModeConfig.RadioButton1.Checked = True
+        Window.Click(TouchingEditor.My.MyProject.Forms.ModeConfig.Label12)
+        Assert.Equal("text", main.Mode)
+    End Sub
+End Class
