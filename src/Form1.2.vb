@@ -279,6 +279,13 @@ Partial Public Class Form1
             ppVar.Text = "印刷プレビュー"
             ppVar.MinimizeBox = True
             ppVar.WindowState = FormWindowState.Maximized
+            ' Mono's preview leaves its own PrintController on PrintDocument1, and the print button
+            ' of its ToolBar (the first) prints nothing: both are put right here. The .NET preview
+            ' has no ToolBar.
+            AddHandler ppVar.FormClosed, Sub() PrintDocument1.PrintController = New Printing.StandardPrintController
+            For Each previewBar In ppVar.Controls.OfType(Of ToolBar)()
+                AddHandler previewBar.ButtonClick, Sub(bar, args) If previewBar.Buttons.IndexOf(args.Button) = 0 Then PrintDocument1.PrintController = New Printing.StandardPrintController : PrintDocument1.Print()
+            Next
             ppVar.Show()
 
         ElseIf menu1 = "編集" Then
@@ -320,6 +327,11 @@ Partial Public Class Form1
             End If
         End If
 
+        ' Mono's printer Graphics takes display units (1/100 inch) as points: they are scaled back
+        ' so that a page holds what the preview shows.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then
+            e.Graphics.ScaleTransform(0.72F, 0.72F)
+        End If
         Dim PrintFont As New System.Drawing.Font("Meiryo UI", 12)
         Dim fontHeight As Single = PrintFont.GetHeight(e.Graphics)
         Dim charCode As Integer
