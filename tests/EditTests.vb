@@ -24,6 +24,33 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub ContextMenuItemsRunTheirHandlers()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = "one" & vbLf & "two"
+        main.RichTextBox1.Select(5, 0)
+        Window.Click(main.行選択SToolStripMenuItem)
+        Window.Click(main.コピーToolStripMenuItem)
+        Assert.Equal("two", Clipboard.GetText())
+        Window.Click(main.Twitterで選択範囲をつぶやくToolStripMenuItem)
+        Assert.Equal("two", main.TweetValue)
+        Window.Click(main.すべて選択ToolStripMenuItem)
+        Assert.Equal(0, main.RichTextBox1.SelectionStart)
+        Window.Click(main.貼り付けToolStripMenuItem)
+        Assert.StartsWith("two", main.RichTextBox1.Text)
+        main.RichTextBox1.SelectAll()
+        Window.Click(main.切り取りToolStripMenuItem)
+        Assert.Equal("", main.RichTextBox1.Text)
+        Window.Click(main.元に戻すUToolStripMenuItem)
+        Assert.StartsWith("tw", main.RichTextBox1.Text)
+        Window.Focus(main)
+        main.RichTextBox1.Select(1, 0)
+        Window.Click(main.行削除DToolStripMenuItem)
+        Window.Pump()
+        Assert.False(main.RichTextBox1.Text.StartsWith("tw"))
+        Application.OpenForms.OfType(Of TouchingEditor.Tweet)().ToList().ForEach(Sub(tweet) tweet.Close())
+    End Sub
+
+    <Fact>
     Public Sub SelectDuplicateAndDeleteTheCaretsLine()
         Dim main = Window.Open()
         main.RichTextBox1.Text = "one" & vbLf & "two" & vbLf & "three"
@@ -36,14 +63,10 @@ Public Class EditTests
         Window.Click(main.Label2)
         Assert.Equal("one" & vbLf & "two" & vbLf & "two" & vbLf & "three", main.RichTextBox1.Text)
         Assert.Equal("    1" & vbLf & "    2" & vbLf & "    3" & vbLf & "    4", main.RichTextBox2.Text)
-        main.Activate()
-        main.RichTextBox1.Focus()
+        Window.Focus(main)
         main.RichTextBox1.Select(5, 0)
         Window.Click(main.Label3)
-        For i = 1 To 20
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Next
+        Window.Pump()
         Assert.Equal("one" & vbLf & vbLf & "two" & vbLf & "three", main.RichTextBox1.Text)
     End Sub
 

@@ -99,5 +99,12 @@ Public Class SearchTests
         TouchingEditor.My.MyProject.Forms.ModeConfig.RadioButton1.Checked = True
         Window.Click(TouchingEditor.My.MyProject.Forms.ModeConfig.Label12)
         Assert.Equal("text", main.Mode)
+        ' Typed text is coloured as it is typed.
+        main.Mode = "html"
+        main.RichTextBox1.Text = "<i>"
+        Window.Focus(main)
+        main.RichTextBox1.Select(3, 0)
+        SendKeys.SendWait("y")
+        Assert.Equal(Color.Blue.ToArgb(), FileTests.ColorAt(main, 1))
     End Sub
 End Class

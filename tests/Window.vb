@@ -53,6 +53,30 @@ Module Window
         main.RunMacro()
     End Sub
 
+    ''' <summary>
+    ''' Makes the main window the active one with the caret in the editor, so that keys sent to
+    ''' the active window (typing here, 行の削除's backspace) reach it.
+    ''' </summary>
+    Sub Focus(main As TouchingEditor.Form1)
+        main.Activate()
+        For wait = 1 To 50
+            Application.DoEvents()
+            If Form.ActiveForm Is main Then Exit For
+            Threading.Thread.Sleep(20)
+        Next
+        main.RichTextBox1.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Lets the window handle the keys queued for it.
+    ''' </summary>
+    Sub Pump()
+        For wait = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+    End Sub
+
     Function TempFile(extension As String) As String
         Return IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
     End Function
