@@ -842,30 +842,27 @@ Partial Public Class Form1
         Next
         RunMacro()
         Encode = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TouchingEditor\Encode").GetValue("Encode", "Shift-JIS")
-        LineNumber()
     End Sub
 
     Private Sub ShowRootPage()
-        menu1 = ""
-        Label1.Text = "ファイル"
-        Label2.Text = "編集"
-        Label3.Text = "検索・置換"
-        Label4.Text = "モード"
-        Label5.Text = If(OnMacro = "On", "記録終了", "マクロ記録")
-        Label6.Text = If(_bScreenMode, "通常表示", "全画面" & vbNewLine & "表示")
-        Label7.Text = ""
+        ShowPage("", "ファイル", "編集", "検索・置換", "モード", If(OnMacro = "On", "記録終了", "マクロ記録"),
+                 If(_bScreenMode, "通常表示", "全画面" & vbNewLine & "表示"), "")
+    End Sub
+
+    ''' <summary>
+    ''' Shows a menu page: its name goes to menu1 and the texts to Label1 to Label7.
+    ''' </summary>
+    Private Sub ShowPage(ByVal page As String, ByVal ParamArray texts As String())
+        menu1 = page
+        Dim labels = {Label1, Label2, Label3, Label4, Label5, Label6, Label7}
+        For i = 0 To labels.Length - 1
+            labels(i).Text = texts(i)
+        Next
     End Sub
 
     Private Sub Label1_Click(sender As Object, e As EventArgs) Handles Label1.Click
         If menu1 = "" Then
-            Label1.Text = "新規"
-            Label2.Text = "開く"
-            Label3.Text = "保存"
-            Label4.Text = "文字コード" & vbNewLine & Encode
-            Label5.Text = "戻る"
-            Label6.Text = "印刷" & vbNewLine & "プレビュー"
-            Label7.Text = "終了"
-            menu1 = "ファイル"
+            ShowPage("ファイル", "新規", "開く", "保存", "文字コード" & vbNewLine & Encode, "戻る", "印刷" & vbNewLine & "プレビュー", "終了")
         ElseIf menu1 = "ファイル" Then
             RunFileStep(",0110")
         ElseIf menu1 = "編集" Then
@@ -877,14 +874,7 @@ Partial Public Class Form1
 
     Private Sub Label2_Click(sender As Object, e As EventArgs) Handles Label2.Click
         If menu1 = "" Then
-            Label1.Text = "元に戻す"
-            Label2.Text = "切り取り"
-            Label3.Text = "コピー"
-            Label4.Text = "貼り付け"
-            Label5.Text = "戻る"
-            Label6.Text = "行の編集"
-            Label7.Text = "すべて選択"
-            menu1 = "編集"
+            ShowPage("編集", "元に戻す", "切り取り", "コピー", "貼り付け", "戻る", "行の編集", "すべて選択")
         ElseIf menu1 = "ファイル" Then
             Dim dialog As New OpenFileDialog
             If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
