@@ -120,12 +120,16 @@ Partial Public Class Form1
                 Dim sr As New System.IO.StreamReader(Filename, System.Text.Encoding.GetEncoding(932))
 
                 If Encode = "jis" Then
+                    sr.Close()
                     sr = New System.IO.StreamReader(Filename, System.Text.Encoding.GetEncoding(50220))
                 ElseIf Encode = "euc" Then
+                    sr.Close()
                     sr = New System.IO.StreamReader(Filename, System.Text.Encoding.GetEncoding(51932))
                 ElseIf Encode = "unicode" Then
+                    sr.Close()
                     sr = New System.IO.StreamReader(Filename, System.Text.Encoding.GetEncoding(1200))
                 ElseIf Encode = "utf8" Then
+                    sr.Close()
                     sr = New System.IO.StreamReader(Filename, System.Text.Encoding.GetEncoding(65001))
                 End If
 

@@ -72,6 +72,40 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub FileOpenedInEucSavesItsNewText()
+        Dim main = Window.Open()
+        Dim euc = Text.Encoding.GetEncoding(51932)
+        Dim path = Window.TempFile(".txt")
+        IO.File.WriteAllText(path, "古い", euc)
+        Window.Click(main.Label1)
+        Window.Click(main.Label4)
+        Window.Click(main.Label4)
+        Window.Run(main, ",0120" & path)
+        main.RichTextBox1.Text = "新しい"
+        Window.Run(main, ",0140" & path)
+        Assert.Equal("新しい", IO.File.ReadAllText(path, euc))
+    End Sub
+
+    <Fact>
+    Public Sub PrintingPagesALongTextAndStartsOverForTheNextJob()
+        Dim main = Window.Open()
+        main.RichTextBox1.Text = String.Join(vbLf, Enumerable.Range(1, 120).Select(Function(n) "行" & n))
+        Dim counts As New List(Of Integer)
+        For job = 1 To 2
+            Dim pages = 0
+            Dim page As Printing.PrintPageEventArgs
+            Do
+                page = New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(850, 1100)), New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+                GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.PrintDocument1, {page})
+                pages += 1
+            Loop While page.HasMorePages AndAlso pages < 20
+            counts.Add(pages)
+        Next
+        Assert.InRange(counts(0), 2, 19)
+        Assert.Equal(counts(0), counts(1))
+    End Sub
+
+    <Fact>
     Public Sub NewFileClearsTextAndIsRecorded()
         Dim main = Window.Open()
         main.RichTextBox1.Text = "a" & vbLf & "b"
