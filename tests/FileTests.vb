@@ -96,7 +96,7 @@ Public Class FileTests
             Dim page As Printing.PrintPageEventArgs
             Do
                 page = New Printing.PrintPageEventArgs(Graphics.FromImage(New Bitmap(850, 1100)), New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
-                GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.PrintDocument1, {page})
+                Window.Raise(main.PrintDocument1, "OnPrintPage", page)
                 pages += 1
             Loop While page.HasMorePages AndAlso pages < 20
             counts.Add(pages)

@@ -39,10 +39,10 @@ Module Window
     End Sub
 
     ''' <summary>
-    ''' Raises an event of a control through its protected On... method.
+    ''' Raises an event of a control or component through its protected On... method.
     ''' </summary>
     Sub Raise(target As Object, method As String, args As EventArgs)
-        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
     End Sub
 
     ''' <summary>
