@@ -354,7 +354,7 @@ Partial Public Class Form1
                     Case &HD, &HA
                         Reader.Read()
                         ' \r\nの両方が現れる場合は”\r\n”で１文字なので\nを飛ばす
-                        If Reader.Peek = Asc(vbLf) Then
+                        If charCode = &HD AndAlso Reader.Peek = Asc(vbLf) Then
                             Reader.Read()
                         End If
                         Exit Do
@@ -387,6 +387,7 @@ Partial Public Class Form1
                 Exit Do
             End If
         Loop
+        PrintFont.Dispose()
         ' 印刷文字がなくなった場合
         If Not e.HasMorePages Then
             ' ストリームを閉じてReaderを解放する
@@ -409,14 +410,14 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' With menu1 "ファイル" the click stops the application through End, which skips FormClosing and
-    ''' its save prompt. With "編集" it selects all text.
+    ''' With menu1 "ファイル" the click closes the window, so FormClosing asks to save unsaved changes.
+    ''' With "編集" it selects all text.
     ''' </summary>
     Private Sub Label7_Click(sender As Object, e As EventArgs) Handles Label7.Click
         If menu1 = "" Then
             Exit Sub
         ElseIf menu1 = "ファイル" Then
-            End
+            Me.Close()
         ElseIf menu1 = "編集" Then
             If OnMacro = "On" Then
                 MacroText = MacroText & ",0260"
@@ -431,9 +432,9 @@ Partial Public Class Form1
    
 
     Private Sub Form1_Closing(sender As Object, e As EventArgs) Handles Me.FormClosing
-        ' Under Option Compare Text this comparison ignores case. SaveCheck runs only when the
+        ' A binary comparison, so a change of case alone counts too. SaveCheck runs only when the
         ' text differs from what was loaded, and closing goes on whatever is answered.
-        If WriteBefore = RichTextBox1.Text Then
+        If StrComp(WriteBefore, RichTextBox1.Text, CompareMethod.Binary) = 0 Then
 
         Else
 
@@ -452,13 +453,12 @@ Partial Public Class Form1
             reply = MessageBox.Show(Filename & "への変更内容を保存しますか？", softname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
             If reply = Windows.Forms.DialogResult.Yes Then
                 SaveYes = "On"
-                ' Filename "無題" goes to save(). Other files are overwritten with
-                ' My.Computer.FileSystem.WriteAllText, which writes UTF-8 whatever encoding the
-                ' file was opened with.
+                ' Filename "無題" goes to save(). Other files are overwritten through step 0140, in
+                ' the encoding chosen on the ファイル page.
                 If Filename = "無題" Then
                     save()
                 Else
-                    My.Computer.FileSystem.WriteAllText(Filename, RichTextBox1.Text, False)
+                    RunFileStep(",0140" & Filename)
                 End If
             ElseIf reply = Windows.Forms.DialogResult.No Then
                 Exit Sub
@@ -511,6 +511,7 @@ Partial Public Class Form1
         Try
             Startpos = InStrRev(RichTextBox1.Text, vbLf, dangostart)
         Catch ex As Exception
+            RichTextBox1.BringToFront()
             Exit Sub
         End Try
         Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
@@ -537,7 +538,8 @@ Partial Public Class Form1
         Try
             Startpos = InStrRev(RichTextBox1.Text, vbLf, dangostart)
         Catch ex As Exception
-
+            ' The caret is at the very start, so its line starts there too.
+            Startpos = 0
         End Try
 
         Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
@@ -747,14 +749,14 @@ Partial Public Class Form1
         Dim select_point As Integer = RichTextBox1.SelectionStart
         Dim select_length As Integer = RichTextBox1.SelectionLength
         Dim selec_text As String = RichTextBox1.SelectedText
-        ' select_length is the length before conversion, and narrowing can change it: "ガ" becomes
-        ' "ｶﾞ", two characters.
+        ' Narrowing can change the length: "ガ" becomes "ｶﾞ", two characters, so the converted text
+        ' is selected by its own length.
         Dim RichTextBox1_Text_02 As String = StrConv(selec_text, VbStrConv.Narrow, 0)
         RichTextBox1.Text = RichTextBox1.Text.Remove(select_point, select_length)
         RichTextBox1.SelectionStart = select_point
         RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, RichTextBox1_Text_02)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.SelectionLength = select_length
+        RichTextBox1.SelectionLength = Len(RichTextBox1_Text_02)
     End Sub
 
     Public Sub fullchange()
@@ -766,7 +768,7 @@ Partial Public Class Form1
         RichTextBox1.SelectionStart = select_point
         RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, RichTextBox1_Text_02)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.SelectionLength = select_length
+        RichTextBox1.SelectionLength = Len(RichTextBox1_Text_02)
     End Sub
 
     ''' <summary>
@@ -967,7 +969,7 @@ Partial Public Class Form1
         If OnMacro = "On" And KeyPush = "On" Then
             MacroText = MacroText & ",0000" & RichTextBox1.Text
         End If
-        If WriteBefore <> RichTextBox1.Text Then
+        If StrComp(WriteBefore, RichTextBox1.Text, CompareMethod.Binary) <> 0 Then
             Me.Text = "*" & Filename & " - " & softname
         End If
         LineNumber()

@@ -159,6 +159,7 @@ Partial Public Class Form1
 CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
 
                 EncodeReg.SetValue("Encode", Encode)
+                EncodeReg.Close()
                 'ファイルを保存
             ElseIf itemstr = "0140" Then
 
@@ -394,9 +395,13 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 ChangeStr = strArray(i + 1)
                 ChangeStr = ChangeStr.Substring(4)
 
-                ' An invalid pattern throws from this constructor, outside any Try, so the
-                ' exception leaves RunMacro.
-                Dim reg3 As New System.Text.RegularExpressions.Regex(SearchStr)
+                ' An invalid pattern ends the whole macro, as a failing match does in 036t.
+                Dim reg3 As System.Text.RegularExpressions.Regex
+                Try
+                    reg3 = New System.Text.RegularExpressions.Regex(SearchStr)
+                Catch ex As Exception
+                    Exit Sub
+                End Try
                 Dim changenlfind As Integer
 
                 changenlfind = InStr(ChangeStr, "\n", CompareMethod.Text)
@@ -404,11 +409,12 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 If changenlfind = 0 Then
                 Else
                     Dim changestrarray As String()
-                    changestrarray = ChangeStr.Split("\"c)
+                    changestrarray = Split(ChangeStr, "\n")
                     Dim changestrarrayi As Integer
-                    changestrarrayi = 0
+                    changestrarrayi = 1
+                    ChangeStr = changestrarray(0)
                     Do Until changestrarray.Length = changestrarrayi
-                        ChangeStr = ChangeStr + changestrarray(changestrarrayi) + vbCrLf
+                        ChangeStr = ChangeStr + vbCrLf + changestrarray(changestrarrayi)
                         changestrarrayi = changestrarrayi + 1
                     Loop
                 End If
@@ -459,12 +465,11 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 ' 036t always restarts from the top, overriding the caret move above.
                 RichTextBox1.SelectionStart = 0
 
-                Dim reg As New System.Text.RegularExpressions.Regex(
-        SearchStr, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-
                 Dim match As System.Text.RegularExpressions.Match
 
                 Try
+                    Dim reg As New System.Text.RegularExpressions.Regex(
+        SearchStr, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                     match = reg.Match(RichTextBox1.Text, RichTextBox1.SelectionStart)
                 Catch ex As Exception
                     Exit Sub
@@ -474,7 +479,7 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
 
                     If CancelFlg = "On" Then
                         '検索開始場所を取得
-                        SearchStart = InStr(RichTextBox1.Text, match.Value, CompareMethod.Text)
+                        SearchStart = match.Index + 1
                         CancelFlg = "Off"
                     Else
                         '検索開始場所を取得
@@ -486,6 +491,9 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                     '検索文字長さを取得
                     LenLong = Len(match.Value)
 
+                Else
+                    ' Nothing is selected, so the zero-length check below reports not found.
+                    LenLong = 0
                 End If
 
                 If SearchStart = Nothing Then
@@ -530,12 +538,11 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 SearchStart = RichTextBox1.SelectionStart +
                     RichTextBox1.SelectionLength + 1
 
-                Dim reg As New System.Text.RegularExpressions.Regex(
-        SearchStr, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-
                 Dim match As System.Text.RegularExpressions.Match
 
                 Try
+                    Dim reg As New System.Text.RegularExpressions.Regex(
+        SearchStr, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                     match = reg.Match(RichTextBox1.Text, RichTextBox1.SelectionStart)
                 Catch ex As Exception
                     Exit Sub
@@ -549,14 +556,15 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                         CancelFlg = "Off"
                     Else
                         '検索開始場所を取得
-                        SearchStart = InStr(RichTextBox1.SelectionStart + 1,
-                                            RichTextBox1.Text, match.Value,
-                                            CompareMethod.Text)
+                        SearchStart = match.Index + 1
                     End If
 
                     '検索文字長さを取得
                     LenLong = Len(match.Value)
 
+                Else
+                    ' Nothing is selected, so the zero-length check below reports not found.
+                    LenLong = 0
                 End If
 
                 If SearchStart = Nothing Then
@@ -584,7 +592,12 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 ChangeStr = strArray(i + 1)
                 ChangeStr = ChangeStr.Substring(4)
 
-                Dim reg3 As New System.Text.RegularExpressions.Regex(SearchStr)
+                Dim reg3 As System.Text.RegularExpressions.Regex
+                Try
+                    reg3 = New System.Text.RegularExpressions.Regex(SearchStr)
+                Catch ex As Exception
+                    Exit Sub
+                End Try
                 Dim changenlfind As Integer
 
                 changenlfind = InStr(ChangeStr, "\n", CompareMethod.Text)
@@ -592,11 +605,12 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 If changenlfind = 0 Then
                 Else
                     Dim changestrarray As String()
-                    changestrarray = ChangeStr.Split("\"c)
+                    changestrarray = Split(ChangeStr, "\n")
                     Dim changestrarrayi As Integer
-                    changestrarrayi = 0
+                    changestrarrayi = 1
+                    ChangeStr = changestrarray(0)
                     Do Until changestrarray.Length = changestrarrayi
-                        ChangeStr = ChangeStr + changestrarray(changestrarrayi) + vbCrLf
+                        ChangeStr = ChangeStr + vbCrLf + changestrarray(changestrarrayi)
                         changestrarrayi = changestrarrayi + 1
                     Loop
                 End If
@@ -623,7 +637,12 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 'Changeストライングの取得
                 ChangeStr = strArray(i + 1)
                 ChangeStr = ChangeStr.Substring(4)
-                Dim reg3 As New System.Text.RegularExpressions.Regex(SearchStr)
+                Dim reg3 As System.Text.RegularExpressions.Regex
+                Try
+                    reg3 = New System.Text.RegularExpressions.Regex(SearchStr)
+                Catch ex As Exception
+                    Exit Sub
+                End Try
                 Dim changenlfind As Integer
 
                 changenlfind = InStr(ChangeStr, "\n", CompareMethod.Text)
@@ -631,11 +650,12 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 If changenlfind = 0 Then
                 Else
                     Dim changestrarray As String()
-                    changestrarray = ChangeStr.Split("\"c)
+                    changestrarray = Split(ChangeStr, "\n")
                     Dim changestrarrayi As Integer
-                    changestrarrayi = 0
+                    changestrarrayi = 1
+                    ChangeStr = changestrarray(0)
                     Do Until changestrarray.Length = changestrarrayi
-                        ChangeStr = ChangeStr + changestrarray(changestrarrayi) + vbCrLf
+                        ChangeStr = ChangeStr + vbCrLf + changestrarray(changestrarrayi)
                         changestrarrayi = changestrarrayi + 1
                     Loop
                 End If
@@ -764,6 +784,7 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 reg.SetValue("LineSubR", LineSubR)
                 reg.SetValue("LineSubG", LineSubG)
                 reg.SetValue("LineSubB", LineSubB)
+                reg.Close()
                 ' Skips the eleven entries already read above.
                 i = i + 11
                 '計算置換

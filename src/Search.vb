@@ -67,7 +67,13 @@ Public Class Search
             If Form1.OnMacro = "On" Then 'マクロの記録中なら記録する
                 Form1.MacroText = Form1.MacroText & ",035a" & TextBox1.Text & ",035b" & TextBox2.Text
             End If
-            Dim regText As New System.Text.RegularExpressions.Regex(TextBox1.Text) '指定文字列で初期化
+            Dim regText As System.Text.RegularExpressions.Regex
+            Try
+                regText = New System.Text.RegularExpressions.Regex(TextBox1.Text) '指定文字列で初期化
+            Catch ex As Exception
+                ' An invalid pattern replaces nothing, as a failing search finds nothing.
+                Exit Sub
+            End Try
 
             Dim ChengeText As String = TextBox2.Text
             ' "\n" here is the two characters backslash and n, because Visual Basic strings have
@@ -75,10 +81,11 @@ Public Class Search
             Dim linechenge As Integer = InStr(ChengeText, "\n") '置き換え後の改行文字
             If linechenge = "0" Then
             Else
-                Dim Cenges() As String = TextBox2.Text.Split("\"c)
-                Dim Cengei As Integer = 0
+                Dim Cenges() As String = Split(TextBox2.Text, "\n")
+                Dim Cengei As Integer = 1
+                ChengeText = Cenges(0)
                 While Not Cenges.Length = Cengei
-                    ChengeText = ChengeText + Cenges(Cengei) + vbCrLf
+                    ChengeText = ChengeText + vbCrLf + Cenges(Cengei)
                     Cengei = Cengei + 1
                 End While
             End If
@@ -156,16 +163,23 @@ Public Class Search
                     Form1.MacroText = Form1.MacroText & ",037a" & TextBox1.Text & ",037b" & TextBox2.Text
                 End If
 
-                Dim regText As New System.Text.RegularExpressions.Regex(TextBox1.Text) '指定文字列で初期化
+                Dim regText As System.Text.RegularExpressions.Regex
+                Try
+                    regText = New System.Text.RegularExpressions.Regex(TextBox1.Text) '指定文字列で初期化
+                Catch ex As Exception
+                    ' An invalid pattern replaces nothing, as a failing search finds nothing.
+                    Exit Sub
+                End Try
 
                 Dim ChengeText As String = TextBox2.Text
                 Dim linechenge As Integer = InStr(ChengeText, "\n") '置き換え後の改行文字
                 If linechenge = "0" Then
                 Else
-                    Dim Cenges() As String = TextBox2.Text.Split("\"c)
-                    Dim Cengei As Integer = 0
+                    Dim Cenges() As String = Split(TextBox2.Text, "\n")
+                    Dim Cengei As Integer = 1
+                    ChengeText = Cenges(0)
                     While Not Cenges.Length = Cengei
-                        ChengeText = ChengeText + Cenges(Cengei) + vbCrLf
+                        ChengeText = ChengeText + vbCrLf + Cenges(Cengei)
                         Cengei = Cengei + 1
                     End While
                 End If
@@ -181,16 +195,23 @@ Public Class Search
                     Form1.MacroText = Form1.MacroText & ",038a" & TextBox1.Text & ",038b" & TextBox2.Text
                 End If
 
-                Dim regText As New System.Text.RegularExpressions.Regex(TextBox1.Text) '指定文字列で初期化
+                Dim regText As System.Text.RegularExpressions.Regex
+                Try
+                    regText = New System.Text.RegularExpressions.Regex(TextBox1.Text) '指定文字列で初期化
+                Catch ex As Exception
+                    ' An invalid pattern replaces nothing, as a failing search finds nothing.
+                    Exit Sub
+                End Try
 
                 Dim ChengeText As String = TextBox2.Text
                 Dim linechenge As Integer = InStr(ChengeText, "\n") '置き換え後の改行文字
                 If linechenge = "0" Then
                 Else
-                    Dim Cenges() As String = TextBox2.Text.Split("\"c)
-                    Dim Cengei As Integer = 0
+                    Dim Cenges() As String = Split(TextBox2.Text, "\n")
+                    Dim Cengei As Integer = 1
+                    ChengeText = Cenges(0)
                     While Not Cenges.Length = Cengei
-                        ChengeText = ChengeText + Cenges(Cengei) + vbCrLf
+                        ChengeText = ChengeText + vbCrLf + Cenges(Cengei)
                         Cengei = Cengei + 1
                     End While
                 End If
@@ -270,9 +291,9 @@ Public Class Search
                 Form1.RichTextBox1.SelectionStart = 0
             End If
             ' Regex search ignores case, while plain search and regex replace do not.
-            Dim Cre As New System.Text.RegularExpressions.Regex(TextBox1.Text, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
             Try
-                ' A failing match exits without a message.
+                Dim Cre As New System.Text.RegularExpressions.Regex(TextBox1.Text, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                ' An invalid pattern or a failing match exits without a message.
                 CJ = Cre.Match(Form1.RichTextBox1.Text, Form1.RichTextBox1.SelectionStart)
             Catch ex As Exception
                 Exit Sub
@@ -281,12 +302,11 @@ Public Class Search
             If CJ.Success Then
                 '見つかった場合
                 If NormalSearch = "On" Then
-                    ' InStr turns the matched text into a 1-based position. From the top that is
-                    ' its first occurrence in the text.
-                    SearchS = InStr(Form1.RichTextBox1.Text, CJ.Value, CompareMethod.Binary)
+                    ' The match's own index, made 1-based like the InStr position of a plain search.
+                    SearchS = CJ.Index + 1
                     NormalSearch = "Off"
                 Else
-                    SearchS = InStr(Form1.RichTextBox1.SelectionStart + 1, Form1.RichTextBox1.Text, CJ.Value, CompareMethod.Binary)
+                    SearchS = CJ.Index + 1
                 End If
 
                 LenLong = Len(CJ.Value)

@@ -71,7 +71,7 @@ Public Class EditTests
     End Sub
 
     <Fact>
-    Public Sub LineSelectionAtTheVeryStartSelectsNothing()
+    Public Sub LineOperationsAtTheVeryStart()
         Dim main = Window.Open()
         main.RichTextBox1.Text = "one" & vbLf & "two"
         main.RichTextBox1.Select(0, 0)
@@ -81,6 +81,19 @@ Public Class EditTests
         main.RichTextBox1.Select(2, 0)
         main.SelectRow()
         Assert.Equal("one", main.RichTextBox1.SelectedText)
+        ' Duplicating there does nothing, and the editor is back in front of its snapshot.
+        main.RichTextBox1.Select(0, 0)
+        main.Copyrow()
+        Assert.Equal("one" & vbLf & "two", main.RichTextBox1.Text)
+        Assert.Equal(0, main.Controls.GetChildIndex(main.RichTextBox1))
+        ' Deleting there deletes the first line, whatever line an earlier operation found.
+        main.RichTextBox1.Select(5, 0)
+        main.SelectRow()
+        Window.Focus(main)
+        main.RichTextBox1.Select(0, 0)
+        main.deleterow()
+        Window.Pump()
+        Assert.Equal(vbLf & "two", main.RichTextBox1.Text)
     End Sub
 
     <Fact>

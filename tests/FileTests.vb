@@ -91,7 +91,9 @@ Public Class FileTests
         Dim main = Window.Open()
         main.RichTextBox1.Text = String.Join(vbLf, Enumerable.Range(1, 120).Select(Function(n) "行" & n))
         Dim counts As New List(Of Integer)
-        For job = 1 To 2
+        For job = 1 To 3
+            ' The last job has every other line blank: blank lines take their room too.
+            If job = 3 Then main.RichTextBox1.Text = String.Join(vbLf, Enumerable.Range(1, 120).Select(Function(n) If(n Mod 2 = 0, "", "行" & n)))
             Dim pages = 0
             Dim page As Printing.PrintPageEventArgs
             Do
@@ -103,6 +105,7 @@ Public Class FileTests
         Next
         Assert.InRange(counts(0), 2, 19)
         Assert.Equal(counts(0), counts(1))
+        Assert.Equal(counts(0), counts(2))
     End Sub
 
     <Fact>
@@ -158,6 +161,16 @@ Public Class FileTests
         main.SaveCheck()
         main.RichTextBox1.Text = "typed"
         Assert.Equal("*無題 - TouchingEditor", main.Text)
+        ' A change of case alone is a change too: 終了 asks, and Yes saves in the file's encoding.
+        Dim path = Window.TempFile(".txt")
+        main.RichTextBox1.Text = "かなabc"
+        Window.Run(main, ",0140" & path)
+        main.RichTextBox1.SelectAll()
+        Window.Click(main.大文字に変換ToolStripMenuItem)
+        Window.Click(main.Label1)
+        Assert.Equal(1, Window.Answer(DialogResult.Yes, Sub() Window.Click(main.Label7)))
+        Assert.True(main.IsDisposed)
+        Assert.Equal(Text.Encoding.GetEncoding(932).GetBytes("かなABC"), IO.File.ReadAllBytes(path))
     End Sub
 
     Friend Shared Function ColorAt(main As TouchingEditor.Form1, index As Integer) As Integer

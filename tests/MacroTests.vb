@@ -69,6 +69,30 @@ Public Class MacroTests
         Window.Run(main, ",0000x1x1,000a2,000b0,038ax(\d),038by$1")
         Assert.Equal("x1y1", main.RichTextBox1.Text.TrimEnd(ChrW(10)))
         Assert.Equal(2, main.RichTextBox1.SelectionStart)
+        ' "\n" in a regex replacement is a line break.
+        Window.Run(main, ",0000a-b-c,035a-,035bX\nY")
+        Assert.Equal("aX|YbX|Yc", SearchTests.Lines(main))
+        Window.Run(main, ",0000a-b-c,037a-,037bX\nY,000a3,000b0,038a-,038bX\nY")
+        Assert.Equal("aX|YbX|Yc", SearchTests.Lines(main))
+        ' An invalid pattern ends the macro.
+        For Each code In {"035a", "036t", "036k", "037a", "038a"}
+            Window.Run(main, "," & code & "(,0000not run")
+            Assert.Equal("aX|YbX|Yc", SearchTests.Lines(main))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RegexSearchStepsSelectTheMatchOrReportNotFound()
+        Dim main = Window.Open()
+        Window.Run(main, ",0000ab abc ab abc,036tab(?=c)")
+        Assert.Equal(3, main.RichTextBox1.SelectionStart)
+        Window.Run(main, ",036kab(?=c)")
+        Assert.Equal(10, main.RichTextBox1.SelectionStart)
+        For Each macro In {",036tz", ",036kz"}
+            Window.Run(main, ",036tab(?=c)")
+            Assert.Equal(1, Window.Answer(DialogResult.OK, Sub() Window.Run(main, macro)))
+            Assert.Equal(0, main.RichTextBox1.SelectionLength)
+        Next
     End Sub
 
     <Fact>

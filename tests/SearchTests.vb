@@ -80,6 +80,48 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub RegexReplacementsTurnBackslashNIntoALineBreak()
+        Dim main = Window.Open()
+        For Each fromTheTop In {True, False}
+            Dim search = OpenSearch(main, "a-b-c", "-", "X\nY", regex:=True)
+            Window.Click(search.Label4)
+            Assert.Equal("aX|YbX|Yc", Lines(main))
+            main.RichTextBox1.Text = "a-b-c"
+            search.RadioButton1.Checked = fromTheTop
+            search.RadioButton2.Checked = Not fromTheTop
+            main.RichTextBox1.Select(2, 0)
+            Window.Click(search.Label6)
+            Assert.Equal(If(fromTheTop, "aX|Yb-c", "a-bX|Yc"), Lines(main))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RegexSearchSelectsTheMatchItselfAndAnInvalidPatternDoesNothing()
+        Dim main = Window.Open()
+        Dim search = OpenSearch(main, "ab abc ab abc", "ab(?=c)", "", regex:=True)
+        Window.Click(search.Label3)
+        Assert.Equal(3, main.RichTextBox1.SelectionStart)
+        Window.Click(search.Label3)
+        Assert.Equal(10, main.RichTextBox1.SelectionStart)
+        search.TextBox1.Text = "("
+        For Each fromTheTop In {True, False}
+            search.RadioButton1.Checked = fromTheTop
+            search.RadioButton2.Checked = Not fromTheTop
+            For Each label In {search.Label6, search.Label4, search.Label3}
+                Window.Click(label)
+                Assert.Equal("ab abc ab abc", main.RichTextBox1.Text)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The editor's lines joined by "|", without the blank lines the RTF round trip leaves at the end.
+    ''' </summary>
+    Friend Shared Function Lines(main As TouchingEditor.Form1) As String
+        Return String.Join("|", main.RichTextBox1.Text.Replace(vbCr, "").TrimEnd(ChrW(10)).Split(ChrW(10)))
+    End Function
+
+    <Fact>
     Public Sub ModeConfigSetsTheModeAndColoursTheText()
         Dim main = Window.Open()
         main.RichTextBox1.Text = "<b>x</b> p { color: red; }"

@@ -77,6 +77,28 @@ Module Window
         Next
     End Sub
 
+    ''' <summary>
+    ''' Runs an action that may show message boxes and answers each with the given button, as a
+    ''' user would. Returns how many were shown.
+    ''' </summary>
+    Function Answer(reply As DialogResult, action As Action) As Integer
+        Dim shown As New List(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso Not shown.Contains(f)).ToList()
+                                       shown.Add(box)
+                                       box.DialogResult = reply
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return shown.Count
+    End Function
+
     Function TempFile(extension As String) As String
         Return IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
     End Function
