@@ -7,7 +7,7 @@ Public Class Search
     ''' Holds the 1-based InStr position of the last cursor-mode plain replace; 0 means the next
     ''' replace starts from the caret.
     ''' </summary>
-    Public NextSearch As Integer = "0"
+    Public NextSearch As Integer = 0
     Public LenLong As Integer
 #Region "ラベルの色動的変化"
     Private Sub Label3_MouseEnter(sender As Object, e As EventArgs) Handles Label3.MouseEnter
@@ -75,24 +75,24 @@ Public Class Search
                 Exit Sub
             End Try
 
-            Dim ChengeText As String = TextBox2.Text
+            Dim ChangeStr As String = TextBox2.Text
             ' "\n" here is the two characters backslash and n, because Visual Basic strings have
             ' no escapes. InStr returns 0 when it is absent.
-            Dim linechenge As Integer = InStr(ChengeText, "\n") '置き換え後の改行文字
-            If linechenge = "0" Then
+            Dim changenlfind As Integer = InStr(ChangeStr, "\n") '置き換え後の改行文字
+            If changenlfind = 0 Then
             Else
-                Dim Cenges() As String = Split(TextBox2.Text, "\n")
-                Dim Cengei As Integer = 1
-                ChengeText = Cenges(0)
-                While Not Cenges.Length = Cengei
-                    ChengeText = ChengeText + vbCrLf + Cenges(Cengei)
-                    Cengei = Cengei + 1
+                Dim changestrarray() As String = Split(TextBox2.Text, "\n")
+                Dim changestrarrayi As Integer = 1
+                ChangeStr = changestrarray(0)
+                While Not changestrarray.Length = changestrarrayi
+                    ChangeStr = ChangeStr + vbCrLf + changestrarray(changestrarrayi)
+                    changestrarrayi = changestrarrayi + 1
                 End While
             End If
 
             ' Regex.Replace reads $ in the replacement as a group substitution, so "$1" inserts
             ' the first group.
-            Form1.RichTextBox1.Text = regText.Replace(Form1.RichTextBox1.Text, ChengeText)
+            Form1.RichTextBox1.Text = regText.Replace(Form1.RichTextBox1.Text, ChangeStr)
             ' The RTF round-trip through RichTextBox3 turns all text black before ChangeText runs.
             Form1.RichTextBox3.Rtf = Form1.RichTextBox1.Rtf
             Form1.RichTextBox3.SelectAll()
@@ -105,8 +105,8 @@ Public Class Search
 
     Private Sub Label6_Click(sender As Object, e As EventArgs) Handles Label6.Click
         '置換
-        Dim afresplace As String 'カーソルの後ろ
-        Dim beforecList As String '前
+        Dim RichTextBox1mid As String 'カーソルの後ろ
+        Dim RichTextBox1Bfr As String '前
         If CheckBox1.Checked = False Then '普通の置換
             If RadioButton1.Checked = True Then '先頭から置換
                 If Form1.OnMacro = "On" Then 'マクロの記録中なら記録する
@@ -125,30 +125,30 @@ Public Class Search
                 End If
                 ' A zero position falls back to the 0-based caret, which NextSearch + 1 turns into
                 ' the 1-based start Replace expects.
-                If NextSearch = "0" Then
+                If NextSearch = 0 Then
                     NextSearch = Form1.RichTextBox1.SelectionStart
                 End If
 
                 ' Replace with a start above 1 returns only the text from that start onward, so
                 ' the part before it is kept here and put back in front.
-                beforecList = Form1.RichTextBox1.Text.Substring(0, NextSearch)
+                RichTextBox1Bfr = Form1.RichTextBox1.Text.Substring(0, NextSearch)
                 'カーソルより前を取得
-                afresplace = Replace(Form1.RichTextBox1.Text, TextBox1.Text, TextBox2.Text, NextSearch + 1, 1, CompareMethod.Binary)
+                RichTextBox1mid = Replace(Form1.RichTextBox1.Text, TextBox1.Text, TextBox2.Text, NextSearch + 1, 1, CompareMethod.Binary)
                 'カーソルより後ろか置換
                 NextSearch = InStr(NextSearch + 1, Form1.RichTextBox1.Text, TextBox1.Text, CompareMethod.Binary)
                 'カーソルの位置から検索
 
-                Dim beforecList2 As String = Form1.RichTextBox1.Text.Substring(NextSearch - 1 + Len(TextBox1.Text))
+                Dim RichTextBox1Aft As String = Form1.RichTextBox1.Text.Substring(NextSearch - 1 + Len(TextBox1.Text))
 
                 Try
-                    ' When no match remains, NextSearch becomes 0 and beforecList2 is nearly the
+                    ' When no match remains, NextSearch becomes 0 and RichTextBox1Aft is nearly the
                     ' whole text. The length then goes negative and Substring throws, so the method
                     ' returns with the text unchanged.
-                    afresplace = afresplace.Substring(0, Len(afresplace) - Len(beforecList2))
+                    RichTextBox1mid = RichTextBox1mid.Substring(0, Len(RichTextBox1mid) - Len(RichTextBox1Aft))
                 Catch ex As Exception
                     Return
                 End Try
-                Form1.RichTextBox1.Text = beforecList + afresplace + beforecList2
+                Form1.RichTextBox1.Text = RichTextBox1Bfr + RichTextBox1mid + RichTextBox1Aft
                 Form1.RichTextBox1.SelectionStart = NextSearch
 
                 Form1.RichTextBox3.Rtf = Form1.RichTextBox1.Rtf
@@ -171,20 +171,20 @@ Public Class Search
                     Exit Sub
                 End Try
 
-                Dim ChengeText As String = TextBox2.Text
-                Dim linechenge As Integer = InStr(ChengeText, "\n") '置き換え後の改行文字
-                If linechenge = "0" Then
+                Dim ChangeStr As String = TextBox2.Text
+                Dim changenlfind As Integer = InStr(ChangeStr, "\n") '置き換え後の改行文字
+                If changenlfind = 0 Then
                 Else
-                    Dim Cenges() As String = Split(TextBox2.Text, "\n")
-                    Dim Cengei As Integer = 1
-                    ChengeText = Cenges(0)
-                    While Not Cenges.Length = Cengei
-                        ChengeText = ChengeText + vbCrLf + Cenges(Cengei)
-                        Cengei = Cengei + 1
+                    Dim changestrarray() As String = Split(TextBox2.Text, "\n")
+                    Dim changestrarrayi As Integer = 1
+                    ChangeStr = changestrarray(0)
+                    While Not changestrarray.Length = changestrarrayi
+                        ChangeStr = ChangeStr + vbCrLf + changestrarray(changestrarrayi)
+                        changestrarrayi = changestrarrayi + 1
                     End While
                 End If
 
-                Form1.RichTextBox1.Text = regText.Replace(Form1.RichTextBox1.Text, ChengeText, 1)
+                Form1.RichTextBox1.Text = regText.Replace(Form1.RichTextBox1.Text, ChangeStr, 1)
                 Form1.RichTextBox3.Rtf = Form1.RichTextBox1.Rtf
                 Form1.RichTextBox3.SelectAll()
                 Form1.RichTextBox3.SelectionColor = Color.Black
@@ -203,30 +203,30 @@ Public Class Search
                     Exit Sub
                 End Try
 
-                Dim ChengeText As String = TextBox2.Text
-                Dim linechenge As Integer = InStr(ChengeText, "\n") '置き換え後の改行文字
-                If linechenge = "0" Then
+                Dim ChangeStr As String = TextBox2.Text
+                Dim changenlfind As Integer = InStr(ChangeStr, "\n") '置き換え後の改行文字
+                If changenlfind = 0 Then
                 Else
-                    Dim Cenges() As String = Split(TextBox2.Text, "\n")
-                    Dim Cengei As Integer = 1
-                    ChengeText = Cenges(0)
-                    While Not Cenges.Length = Cengei
-                        ChengeText = ChengeText + vbCrLf + Cenges(Cengei)
-                        Cengei = Cengei + 1
+                    Dim changestrarray() As String = Split(TextBox2.Text, "\n")
+                    Dim changestrarrayi As Integer = 1
+                    ChangeStr = changestrarray(0)
+                    While Not changestrarray.Length = changestrarrayi
+                        ChangeStr = ChangeStr + vbCrLf + changestrarray(changestrarrayi)
+                        changestrarrayi = changestrarrayi + 1
                     End While
                 End If
 
                 ' The caret is saved because the Text and Rtf assignments below move it.
-                Dim Soba As Integer = Form1.RichTextBox1.SelectionStart
+                Dim selectionstartR As Integer = Form1.RichTextBox1.SelectionStart
 
                 ' With startat, only the first match at or after the caret is replaced, and text
                 ' before it is kept.
-                Form1.RichTextBox1.Text = regText.Replace(Form1.RichTextBox1.Text, ChengeText, 1, startat:=Form1.RichTextBox1.SelectionStart)
+                Form1.RichTextBox1.Text = regText.Replace(Form1.RichTextBox1.Text, ChangeStr, 1, startat:=Form1.RichTextBox1.SelectionStart)
                 Form1.RichTextBox3.Rtf = Form1.RichTextBox1.Rtf
                 Form1.RichTextBox3.SelectAll()
                 Form1.RichTextBox3.SelectionColor = Color.Black
                 Form1.RichTextBox1.Rtf = Form1.RichTextBox3.Rtf
-                Form1.RichTextBox1.SelectionStart = Soba
+                Form1.RichTextBox1.SelectionStart = selectionstartR
                 ChangeText()
             End If
         End If
@@ -286,30 +286,30 @@ Public Class Search
 
             SearchS = InStr(NormalSTA, Form1.RichTextBox1.Text, TextBox1.Text, CompareMethod.Binary)
         Else '正規表現を使用する
-            Dim CJ As System.Text.RegularExpressions.Match
+            Dim match As System.Text.RegularExpressions.Match
             If NormalSearch = "On" Then
                 Form1.RichTextBox1.SelectionStart = 0
             End If
             ' Regex search ignores case, while plain search and regex replace do not.
             Try
-                Dim Cre As New System.Text.RegularExpressions.Regex(TextBox1.Text, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                Dim reg As New System.Text.RegularExpressions.Regex(TextBox1.Text, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                 ' An invalid pattern or a failing match exits without a message.
-                CJ = Cre.Match(Form1.RichTextBox1.Text, Form1.RichTextBox1.SelectionStart)
+                match = reg.Match(Form1.RichTextBox1.Text, Form1.RichTextBox1.SelectionStart)
             Catch ex As Exception
                 Exit Sub
             End Try
 
-            If CJ.Success Then
+            If match.Success Then
                 '見つかった場合
                 If NormalSearch = "On" Then
                     ' The match's own index, made 1-based like the InStr position of a plain search.
-                    SearchS = CJ.Index + 1
+                    SearchS = match.Index + 1
                     NormalSearch = "Off"
                 Else
-                    SearchS = CJ.Index + 1
+                    SearchS = match.Index + 1
                 End If
 
-                LenLong = Len(CJ.Value)
+                LenLong = Len(match.Value)
             Else
             End If
         End If
