@@ -90,8 +90,7 @@ Partial Public Class Form1
     ''' Encode value keeps Shift-JIS.
     ''' </summary>
     Private Sub RichTextBox3_DragDrop(sender As Object, e As DragEventArgs) Handles RichTextBox3.DragDrop
-        Dim iFI As Boolean = e.Data.GetDataPresent(DataFormats.FileDrop)
-        If iFI = True Then
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             Dim Files = e.Data.GetData(DataFormats.FileDrop)
             Dim strFilePath As String = Files(0)
             Filename = strFilePath
@@ -132,7 +131,6 @@ Partial Public Class Form1
             End If
             ModeColor()
             FileOpen = "Off"
-            Dim filestr = System.IO.Path.GetFileName(Filename)
             RichTextBox1.BringToFront()
         End If
     End Sub
@@ -218,7 +216,7 @@ Partial Public Class Form1
 
             ' Full starts at 0, so only the first toggle takes this branch. Afterwards it stays 1,
             ' and _bScreenMode alone decides between entering and leaving full screen.
-            If Full = "0" Then
+            If Full = 0 Then
                 prevFormState = Me.WindowState
                 prevFormStyle = Me.FormBorderStyle
                 ' Restoring from maximized first makes prevFormSize hold the normal client size.
@@ -230,7 +228,7 @@ Partial Public Class Form1
                 Me.WindowState = FormWindowState.Maximized
                 Label6.Text = "通常表示"
                 _bScreenMode = True
-                Full = "1"
+                Full = 1
                 FullS = "On"
                 If OnMacro = "On" Then
                     MacroText = MacroText & ",0030"
@@ -306,25 +304,16 @@ Partial Public Class Form1
     ''' first page of a job, and it is set back to Nothing once the last page is drawn.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        Dim masaka0 As String = "0"
-
-
         Dim kariPath As String = ""
-        Dim printfilename As String = ""
-
 
         If IsNothing(Reader) Then
             ' The text goes through Print.txt in the application folder as Shift-JIS, so
             ' characters Shift-JIS cannot hold do not print as typed.
-            kariPath = My.Application.Info.DirectoryPath.ToString & "\Print.txt"
+            kariPath = My.Application.Info.DirectoryPath & "\Print.txt"
             Dim sw As New StreamWriter(kariPath, False, System.Text.Encoding.GetEncoding("shift_jis"))
             sw.Write(RichTextBox1.Text)
             sw.Close()
             Reader = New StreamReader(kariPath, System.Text.Encoding.GetEncoding("Shift-JIS"))
-            If masaka0 = "0" Then
-                printfilename = kariPath
-                masaka0 = "1"
-            End If
         End If
 
         ' Mono's printer Graphics takes display units (1/100 inch) as points: they are scaled back
@@ -477,19 +466,19 @@ Partial Public Class Form1
 
         Dim selectstring As String
         Dim selectlen As Integer
-        Dim dangostart As Integer = RichTextBox1.SelectionStart
+        Dim selectionstartR As Integer = RichTextBox1.SelectionStart
         Try
             ' InStrRev rejects a start of 0, so with the caret at the very beginning the method
             ' ends without selecting anything.
-            Startpos = InStrRev(RichTextBox1.Text, vbLf, dangostart)
+            Startpos = InStrRev(RichTextBox1.Text, vbLf, selectionstartR)
         Catch ex As Exception
             Exit Sub
         End Try
         Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
         Dim inserts() As String = inserttext.Split(vbLf)
         ' Splitting on vbLf alone matches RichTextBox text, whose line breaks are single LFs.
-        Dim regex() As String = RichTextBox1.Text.Split(vbLf)
-        selectstring = regex(inserts.Length - 1)
+        Dim lines() As String = RichTextBox1.Text.Split(vbLf)
+        selectstring = lines(inserts.Length - 1)
         selectlen = Len(selectstring)
         RichTextBox1.SelectionStart = Startpos
         RichTextBox1.SelectionLength = selectlen
@@ -507,22 +496,22 @@ Partial Public Class Form1
         RichTextBox4.BringToFront()
         Dim selectstring As String
         Dim selectlen As Integer
-        Dim dangostart As Integer = RichTextBox1.SelectionStart
+        Dim selectionstartR As Integer = RichTextBox1.SelectionStart
         Try
-            Startpos = InStrRev(RichTextBox1.Text, vbLf, dangostart)
+            Startpos = InStrRev(RichTextBox1.Text, vbLf, selectionstartR)
         Catch ex As Exception
             RichTextBox1.BringToFront()
             Exit Sub
         End Try
         Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
         Dim inserts() As String = inserttext.Split(vbLf)
-        Dim regex() As String = RichTextBox1.Text.Split(vbLf)
-        selectstring = regex(inserts.Length - 1)
+        Dim lines() As String = RichTextBox1.Text.Split(vbLf)
+        selectstring = lines(inserts.Length - 1)
         selectlen = Len(selectstring)
         RichTextBox1.SelectionStart = Startpos
         RichTextBox1.SelectionLength = selectlen
         RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, selectstring & vbLf)
-        RichTextBox1.SelectionStart = dangostart
+        RichTextBox1.SelectionStart = selectionstartR
         LineNumber()
         RichTextBox1.BringToFront()
         KeyPush = "Off"
@@ -534,9 +523,9 @@ Partial Public Class Form1
         RichTextBox4.BringToFront()
         Dim selectstring As String
         Dim selectlen As Integer
-        Dim dangostart As Integer = RichTextBox1.SelectionStart
+        Dim selectionstartR As Integer = RichTextBox1.SelectionStart
         Try
-            Startpos = InStrRev(RichTextBox1.Text, vbLf, dangostart)
+            Startpos = InStrRev(RichTextBox1.Text, vbLf, selectionstartR)
         Catch ex As Exception
             ' The caret is at the very start, so its line starts there too.
             Startpos = 0
@@ -544,8 +533,8 @@ Partial Public Class Form1
 
         Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
         Dim inserts() As String = inserttext.Split(vbLf)
-        Dim regex() As String = RichTextBox1.Text.Split(vbLf)
-        selectstring = regex(inserts.Length - 1)
+        Dim lines() As String = RichTextBox1.Text.Split(vbLf)
+        selectstring = lines(inserts.Length - 1)
         selectlen = Len(selectstring)
         RichTextBox1.SelectionStart = Startpos
         RichTextBox1.SelectionLength = selectlen
@@ -724,10 +713,10 @@ Partial Public Class Form1
         Dim select_point As Integer = RichTextBox1.SelectionStart
         Dim select_length As Integer = RichTextBox1.SelectionLength
         Dim selec_text As String = RichTextBox1.SelectedText
-        Dim RichTextBox1_Text_02 As String = selec_text.ToLower
+        Dim convertedText As String = selec_text.ToLower
         RichTextBox1.Text = RichTextBox1.Text.Remove(select_point, select_length)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, RichTextBox1_Text_02)
+        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, convertedText)
         RichTextBox1.SelectionStart = select_point
         RichTextBox1.SelectionLength = select_length
     End Sub
@@ -737,10 +726,10 @@ Partial Public Class Form1
         Dim select_point As Integer = RichTextBox1.SelectionStart
         Dim select_length As Integer = RichTextBox1.SelectionLength
         Dim selec_text As String = RichTextBox1.SelectedText
-        Dim RichTextBox1_Text_02 As String = selec_text.ToUpper
+        Dim convertedText As String = selec_text.ToUpper
         RichTextBox1.Text = RichTextBox1.Text.Remove(select_point, select_length)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, RichTextBox1_Text_02)
+        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, convertedText)
         RichTextBox1.SelectionStart = select_point
         RichTextBox1.SelectionLength = select_length
     End Sub
@@ -751,24 +740,24 @@ Partial Public Class Form1
         Dim selec_text As String = RichTextBox1.SelectedText
         ' Narrowing can change the length: "ガ" becomes "ｶﾞ", two characters, so the converted text
         ' is selected by its own length.
-        Dim RichTextBox1_Text_02 As String = StrConv(selec_text, VbStrConv.Narrow, 0)
+        Dim convertedText As String = StrConv(selec_text, VbStrConv.Narrow, 0)
         RichTextBox1.Text = RichTextBox1.Text.Remove(select_point, select_length)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, RichTextBox1_Text_02)
+        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, convertedText)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.SelectionLength = Len(RichTextBox1_Text_02)
+        RichTextBox1.SelectionLength = Len(convertedText)
     End Sub
 
     Public Sub fullchange()
         Dim select_point As Integer = RichTextBox1.SelectionStart
         Dim select_length As Integer = RichTextBox1.SelectionLength
         Dim selec_text As String = RichTextBox1.SelectedText
-        Dim RichTextBox1_Text_02 As String = ToWide(selec_text)
+        Dim convertedText As String = ToWide(selec_text)
         RichTextBox1.Text = RichTextBox1.Text.Remove(select_point, select_length)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, RichTextBox1_Text_02)
+        RichTextBox1.Text = RichTextBox1.Text.Insert(RichTextBox1.SelectionStart, convertedText)
         RichTextBox1.SelectionStart = select_point
-        RichTextBox1.SelectionLength = Len(RichTextBox1_Text_02)
+        RichTextBox1.SelectionLength = Len(convertedText)
     End Sub
 
     ''' <summary>
