@@ -344,7 +344,7 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 ChangeStr = strArray(i + 1)
                 ChangeStr = ChangeStr.Substring(4)
 
-                If NextSearch = "0" Then
+                If NextSearch = 0 Then
                     NextSearch = RichTextBox1.SelectionStart
                 End If
 
@@ -440,9 +440,9 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 SearchStr = strArray(i)
                 SearchStr = SearchStr.Substring(4)
 
-                Dim SwfStr As Integer ' 検索をスルーする文字数
+                Dim SelectedLen As Integer ' 検索をスルーする文字数
 
-                SwfStr = RichTextBox1.SelectionLength
+                SelectedLen = RichTextBox1.SelectionLength
 
                 Dim CancelFlg As String
                 CancelFlg = "Off"
@@ -450,7 +450,7 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 ' Collapsing the selection and moving the caret past it stops the current match
                 ' from being found again.
                 RichTextBox1.SelectionLength = 0
-                RichTextBox1.SelectionStart = RichTextBox1.SelectionStart + SwfStr
+                RichTextBox1.SelectionStart = RichTextBox1.SelectionStart + SelectedLen
 
                 '入力文字が0な場合は終了
                 If Len(SearchStr) = 0 Then
@@ -519,15 +519,15 @@ CurrentUser.CreateSubKey("Software\TouchingEditor\Encode")
                 SearchStr = strArray(i)
                 SearchStr = SearchStr.Substring(4)
 
-                Dim SwfStr As Integer ' 検索をスルーする文字数
+                Dim SelectedLen As Integer ' 検索をスルーする文字数
 
-                SwfStr = RichTextBox1.SelectionLength
+                SelectedLen = RichTextBox1.SelectionLength
 
                 Dim CancelFlg As String
                 CancelFlg = "Off"
 
                 RichTextBox1.SelectionLength = 0
-                RichTextBox1.SelectionStart = RichTextBox1.SelectionStart + SwfStr
+                RichTextBox1.SelectionStart = RichTextBox1.SelectionStart + SelectedLen
 
                 '入力文字が0な場合は終了
                 If Len(SearchStr) = 0 Then
