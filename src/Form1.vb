@@ -474,11 +474,11 @@ Partial Public Class Form1
         Catch ex As Exception
             Exit Sub
         End Try
-        Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
-        Dim inserts() As String = inserttext.Split(vbLf)
+        Dim textBefore As String = Strings.Left(RichTextBox1.Text, Startpos)
+        Dim linesBefore() As String = textBefore.Split(vbLf)
         ' Splitting on vbLf alone matches RichTextBox text, whose line breaks are single LFs.
         Dim lines() As String = RichTextBox1.Text.Split(vbLf)
-        selectstring = lines(inserts.Length - 1)
+        selectstring = lines(linesBefore.Length - 1)
         selectlen = Len(selectstring)
         RichTextBox1.SelectionStart = Startpos
         RichTextBox1.SelectionLength = selectlen
@@ -503,10 +503,10 @@ Partial Public Class Form1
             RichTextBox1.BringToFront()
             Exit Sub
         End Try
-        Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
-        Dim inserts() As String = inserttext.Split(vbLf)
+        Dim textBefore As String = Strings.Left(RichTextBox1.Text, Startpos)
+        Dim linesBefore() As String = textBefore.Split(vbLf)
         Dim lines() As String = RichTextBox1.Text.Split(vbLf)
-        selectstring = lines(inserts.Length - 1)
+        selectstring = lines(linesBefore.Length - 1)
         selectlen = Len(selectstring)
         RichTextBox1.SelectionStart = Startpos
         RichTextBox1.SelectionLength = selectlen
@@ -531,10 +531,10 @@ Partial Public Class Form1
             Startpos = 0
         End Try
 
-        Dim inserttext As String = Strings.Left(RichTextBox1.Text, Startpos)
-        Dim inserts() As String = inserttext.Split(vbLf)
+        Dim textBefore As String = Strings.Left(RichTextBox1.Text, Startpos)
+        Dim linesBefore() As String = textBefore.Split(vbLf)
         Dim lines() As String = RichTextBox1.Text.Split(vbLf)
-        selectstring = lines(inserts.Length - 1)
+        selectstring = lines(linesBefore.Length - 1)
         selectlen = Len(selectstring)
         RichTextBox1.SelectionStart = Startpos
         RichTextBox1.SelectionLength = selectlen
