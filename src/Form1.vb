@@ -118,18 +118,7 @@ Partial Public Class Form1
             LineNumber()
             ' FileOpen is "On" only while ModeColor runs for a freshly loaded file.
             FileOpen = "On"
-            ' Everything after the last dot is the extension, and Option Compare Text makes "HTML"
-            ' match too. A name without a dot, or with any other extension, leaves Mode as it was.
-            Dim words As String() = Filename.Split(".")
-            Dim extension As String = words(words.Length - 1)
-            If extension = "html" Or extension = "htm" Then
-                Mode = "html"
-            ElseIf extension = "css" Then
-                Mode = "css"
-            ElseIf extension = "txt" Then
-                Mode = "text"
-            End If
-            ModeColor()
+            modechange()
             FileOpen = "Off"
             RichTextBox1.BringToFront()
         End If
@@ -1023,17 +1012,20 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Sets Mode from Filename's extension, as a dropped file does, and colours the text again.
+    ''' Sets Mode from Filename's extension and colours the text again.
     ''' </summary>
     Public Sub modechange()
-        Select Case Filename.Substring(Filename.LastIndexOf(".") + 1)
-            Case "html", "htm"
-                Mode = "html"
-            Case "css"
-                Mode = "css"
-            Case "txt"
-                Mode = "text"
-        End Select
+        ' Everything after the last dot is the extension, and Option Compare Text makes "HTML"
+        ' match too. A name without a dot, or with any other extension, leaves Mode as it was.
+        Dim words As String() = Filename.Split(".")
+        Dim extension As String = words(words.Length - 1)
+        If extension = "html" Or extension = "htm" Then
+            Mode = "html"
+        ElseIf extension = "css" Then
+            Mode = "css"
+        ElseIf extension = "txt" Then
+            Mode = "text"
+        End If
         ModeColor()
     End Sub
 
